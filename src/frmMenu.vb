@@ -187,9 +187,8 @@ Public Class frmMenu
         Dim carpetaRandom As Integer = New Random().Next(0, 100)
         Dim carpeta As String = carpetaRFC & carpetaRandom.ToString
         DescargaWS.filezip = carpeta
-        Dim flag_proc As String = SolicitaDescargaWS(DescargaWS)
-
         EstErr = ""
+        Dim flag_proc As String = SolicitaDescargaWS(DescargaWS)
 
         ' "notOK" is the failure value from SolicitaDescargaWS. Any other value is passed on to
         ' ProcesaPaquetes as-is.
