@@ -281,7 +281,7 @@ Public Class frmMenu
             For iniregina As Integer = InireginB To InireginF
                 workSheet.Cells(iniregina, 3).Formula = "Prueba 1 - Fila " & CStr(iniregina)
             Next
-            objworkbook.SaveAs(NombreDePrueba)
+            objworkbook.SaveAs(FileToSave)
             ObjExcel.Quit()
 
             If IO.File.Exists(FileToSave) Then

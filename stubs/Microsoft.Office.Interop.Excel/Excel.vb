@@ -10,7 +10,7 @@ Public Class Application
     Public ReadOnly Property Workbooks As Workbooks
 
     Public Sub New()
-        Workbooks = New Workbooks(Me)
+        Workbooks = New Workbooks
     End Sub
 
     Public Sub Quit()
@@ -18,32 +18,22 @@ Public Class Application
 End Class
 
 Public Class Workbooks
-    Private ReadOnly app As Application
-
-    Friend Sub New(ByVal app As Application)
-        Me.app = app
-    End Sub
-
     Public Function Add() As Workbook
-        Return New Workbook(app)
+        Return New Workbook
     End Function
 End Class
 
 Public Class Workbook
-    Private ReadOnly app As Application
     Public ReadOnly Property ActiveSheet As New Worksheet
 
-    Friend Sub New(ByVal app As Application)
-        Me.app = app
-    End Sub
-
     ''' <summary>
-    ''' As Excel does, a name without a folder goes into DefaultFilePath and a name without an
-    ''' extension gets ".xlsx".
+    ''' As Excel does, a name without a folder goes into the current folder, not DefaultFilePath,
+    ''' and a name without an extension gets ".xlsx". Excel takes Windows paths, so "\" separates
+    ''' folders.
     ''' </summary>
     Public Sub SaveAs(ByVal Filename As String)
         If Path.GetExtension(Filename) = "" Then Filename &= ".xlsx"
-        If Path.GetDirectoryName(Filename) = "" Then Filename = Path.Combine(app.DefaultFilePath, Filename)
+        Filename = Filename.Replace("\"c, Path.DirectorySeparatorChar)
         Dim lineas As New List(Of String)
         For Each fila In ActiveSheet.celdas
             lineas.Add(String.Join(vbTab, fila.Value.Values.Select(Function(celda) celda.Formula)))

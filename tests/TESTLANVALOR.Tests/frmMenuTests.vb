@@ -120,4 +120,18 @@ Public Class frmMenuTests
             Assert.Contains("No hay paquetes para descargar", frm.txtmen.Text)
         End Using
     End Sub
+
+    <Fact>
+    Sub DelFolderZip_GuardaElLibroEnPathexcel()
+        Dim libro As String = Path.Combine(pathexcel, "Prueba1.xlsx")
+        File.Delete(libro)
+        Using frm As New frmMenu
+            frm.Show()
+            ' Under Mono the handler's Finally ends in ReleaseComObject's "Value must be a Com
+            ' object.": there is no COM here.
+            Record.Exception(Sub() frm.btncarpz.PerformClick())
+        End Using
+        Assert.True(File.Exists(libro))
+        Assert.Equal("Prueba 1 - Fila 1", File.ReadAllLines(libro)(0))
+    End Sub
 End Class
