@@ -102,7 +102,7 @@ Public Class frmMenu
         btndesc.Enabled = False
 
         Const naturaleza As String = "NATURALEZA"
-        Dim IdSolicitud As String
+        Dim token As String
 
         Call AppBrStart(pbarv)
 
@@ -126,8 +126,8 @@ Public Class frmMenu
             .naturaleza = naturaleza
         End With
 
-        IdSolicitud = SolicitaDescargaWS(DescargaWS)
-        DescargaWS.idSolicitud = AsignaIdSolicitud(DescargaWS, IdSolicitud)
+        token = SolicitaDescargaWS(DescargaWS)
+        DescargaWS.idSolicitud = AsignaIdSolicitud(DescargaWS, token)
 
         ' The status is trimmed before it is compared with EstatusSolicitudDescarga.OK.
         If Trim(DescargaWS.estatus) = EstatusSolicitudDescarga.OK Then
