@@ -106,8 +106,6 @@ Public Class frmMenu
 
         Call AppBrStart(pbarv)
 
-        Dim fecha_inicial As Date = CDate(dtpev.Value.ToString("yyyy-MM-dd") & " " & cboev3.Text & ":" & cboev2.Text & ":" & cboev1.Text)
-        Dim fecha_final As Date = CDate(dtpag.Value.ToString("yyyy-MM-dd") & " " & cboag3.Text & ":" & cboag2.Text & ":" & cboag1.Text)
         ' This builds the text sent to the service as "yyyy-MM-dd HH:mm:ss" from the picker date
         ' and the three combos. For example, 8 h, 5 min and 0 s gives "... 08:05:00".
         Dim c_inicio As String = dtpev.Value.ToString("yyyy-MM-dd") & " " & cboev3.Text & ":" & cboev2.Text & ":" & cboev1.Text
