@@ -130,7 +130,7 @@ Public Class frmMenu
         ' The status is trimmed before it is compared with EstatusSolicitudDescarga.OK.
         If Trim(DescargaWS.estatus) = EstatusSolicitudDescarga.OK Then
             Cursor = Cursors.Default
-            Dim msg As String = "" & MsgRGB1 & "Se solicitó correctamente la descarga:" & "" &
+            Dim msg As String = MsgRGB1 & "Se solicitó correctamente la descarga:" &
                 DescargaWS.idSolicitud & vbCrLf &
                 "Fecha de ventas Inicio :" & DescargaWS.fechaInicial &
                 "  Fecha de ventas Fin : " & DescargaWS.fechaFinal &
@@ -145,7 +145,7 @@ Public Class frmMenu
             msgerr &= "Se Rechazó la siguiente Solicitud: "
             msgerr &= vbCrLf & vbCrLf & "Naturaleza de la Solicitud : " & DescargaWS.naturaleza
             msgerr &= vbCrLf & "Fecha de ventas Inicio :" & DescargaWS.fechaInicial & "  Fecha de ventas Fin : " & DescargaWS.fechaFinal
-            msgerr &= vbCrLf & "Estatus de la Solicitud : " & CStr(msgerror.evento)
+            msgerr &= vbCrLf & "Estatus de la Solicitud : " & msgerror.evento
             msgerr &= vbCrLf & "Mensaje de la Solicitud :" & msgerror.mensaje
 
             If Len(msgerror.mensaje) > 0 Then
