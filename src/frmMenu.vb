@@ -199,8 +199,7 @@ Public Class frmMenu
         Me.Cursor = Cursors.WaitCursor
         Call AppBrStart(pbarv)
 
-        Dim res As Respuesta = New Respuesta
-        res = ProcesaPaquetes(DescargaWS, flag_proc)
+        Dim res As Respuesta = ProcesaPaquetes(DescargaWS, flag_proc)
         txtmen.Text &= vbCrLf & vbCrLf & "Respuesta del web service - Estado : " & res.CodEstatus & "  | Mensaje =  : " & res.Mensaje
         Call AppBrStart(pbarv)
         ' A Nothing IdsPaquetes means the service returned no packages for this request.
@@ -213,8 +212,7 @@ Public Class frmMenu
         If res.CodEstatus = "5000" Then
             If Not res.IdsPaquetes Is Nothing Then
                 Call AppBrStart(pbarv)
-                Dim res1 As Respuesta = New Respuesta
-                res1 = DescargaPaquetes(DescargaWS, res.IdsPaquetes)
+                Dim res1 As Respuesta = DescargaPaquetes(DescargaWS, res.IdsPaquetes)
                 If res1.CodEstatus = "5000" Then
                     Dim carpetaZIP As String = DescargaWS.carpeta
                     Call AppBrStart(pbarv)
