@@ -214,7 +214,6 @@ Public Class frmMenu
                 Call AppBrStart(pbarv)
                 Dim res1 As Respuesta = DescargaPaquetes(DescargaWS, res.IdsPaquetes)
                 If res1.CodEstatus = "5000" Then
-                    Dim carpetaZIP As String = DescargaWS.carpeta
                     Call AppBrStart(pbarv)
                     pbarv.Hide()
                     txtmen.Text &= vbCrLf & vbCrLf & "Respuesta de descarga de paquetes - Estatus = 5000  se descargaron los paquetes"
