@@ -163,7 +163,7 @@ Public Class frmMenu
         ' The ID is trimmed here because it is used both in the request and in the folder name.
         txtsol.Text = Trim(txtsol.Text)
 
-        If Trim(txtsol.Text) = "" Then
+        If txtsol.Text = "" Then
             MsgBox("Escriba el ID de la solicitud", vbOKOnly + vbExclamation, "")
             Exit Sub
         End If
@@ -191,7 +191,7 @@ Public Class frmMenu
         ' "notOK" is the failure value from SolicitaDescargaWS. Any other value is passed on to
         ' ProcesaPaquetes as-is.
         If flag_proc = "notOK" Then
-            MsgBox("No se pudo solicitar descarga, mensaje de error: " & EstErr & "", vbOKOnly + vbExclamation, "")
+            MsgBox("No se pudo solicitar descarga, mensaje de error: " & EstErr, vbOKOnly + vbExclamation, "")
             btngn.Enabled = True
             Exit Sub
         End If
