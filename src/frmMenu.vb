@@ -269,12 +269,12 @@ Public Class frmMenu
             End If
             Dim objworkbook As Excel.Workbook = ObjExcel.Workbooks.Add
             Dim workSheet As Excel.Worksheet = objworkbook.ActiveSheet
-            Dim InireginB As Integer = 1
+            Dim filaInicial As Integer = 1
             ' Rnd returns a value in [0, 1), so the last row is in 1..100. At least one row is
             ' always written, in column 3.
-            Dim InireginF As Integer = CInt(Int((100 - 1 + 1) * Rnd() + 1))
-            For iniregina As Integer = InireginB To InireginF
-                workSheet.Cells(iniregina, 3).Formula = "Prueba 1 - Fila " & CStr(iniregina)
+            Dim filaFinal As Integer = CInt(Int((100 - 1 + 1) * Rnd() + 1))
+            For fila As Integer = filaInicial To filaFinal
+                workSheet.Cells(fila, 3).Formula = "Prueba 1 - Fila " & CStr(fila)
             Next
             objworkbook.SaveAs(FileToSave)
             ObjExcel.Quit()
