@@ -47,9 +47,8 @@ Public Class frmMenu
         Dim intc As Integer = 0
         For intc = 0 To 23
             C = CStr(intc)
-            ' C is converted to a number for this comparison, so 0 to 9 get a leading zero. For
-            ' example, 7 becomes "07" and 23 stays "23".
-            If C < 10 Then
+            ' 0 to 9 get a leading zero. For example, 7 becomes "07" and 23 stays "23".
+            If intc < 10 Then
                 C = "0" & C
             End If
             cboev3.Items.Add(C)
@@ -57,7 +56,7 @@ Public Class frmMenu
         Next
         For intc = 0 To 59
             C = CStr(intc)
-            If C < 10 Then
+            If intc < 10 Then
                 C = "0" & C
             End If
             cboev2.Items.Add(C)
